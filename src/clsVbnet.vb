@@ -273,6 +273,25 @@ Public Class clsVbnet
 
         Return str
     End Function
+    '变量的类型：上传的文件是对象，其余是字符串
+    Public Function getControlType(ByVal field_web_control_type As String) As String
+        If field_web_control_type = "file" Then Return "Object"
+        Return "String"
+    End Function
+    '读取提交的字段值的表达式
+    Public Function getRequestStr(ByVal field_web_control_type As String, ByVal field_tablename As String, ByVal prefix As String) As String
+        If field_web_control_type = "file" Then Return "Request.Files(""" & prefix & field_tablename & """).FileName"
+        Return "Request.Form(""" & prefix & field_tablename & """)"
+    End Function
+    '把记录集当前记录的每个字段复制到它的 ActiveField 变量
+    Public Function CreateEdit() As String
+        Dim str As String = ""
+        Dim dr As DataRow
+        For Each dr In dt.Rows
+            str += "	ActiveField" & dr!field_tablename & " = rs(""" & dr!field_tablename & """)" & vbCrLf
+        Next
+        Return str
+    End Function
     Public Function create_seek() As String
         Return ""
     End Function
@@ -295,16 +314,46 @@ Public Class clsVbnet
         Return ""
     End Function
     Public Function createInsert(ByVal databaseType As String) As String
-        Return ""
+        Return createSave(True)
     End Function
     Public Function createBinaryInsert() As String
-        Return ""
+        Return createSave(True)
     End Function
     Public Function createBinaryUpdate() As String
-        Return ""
+        Return createSave(False)
     End Function
     Public Function createUpdate(ByVal databaseType As String) As String
-        Return ""
+        Return createSave(False)
+    End Function
+    '###########################################################################
+    '功能：用 ADO 的记录集插入(isAdd)或更新一条记录，值不拼进 sql；
+    '      二进制字段取自上传时准备好的 <字段>Bin 和 <字段>ColSize
+    '###########################################################################
+    Private Function createSave(ByVal isAdd As Boolean) As String
+        Dim str As String = vbCrLf
+        str += "Set rs = Server.CreateObject(""ADODB.Recordset"")" + vbCrLf
+        If isAdd Then
+            str += "rs.Open ""select * from " + dt.TableName() + " where 1=0"", conn, 1, 3" + vbCrLf
+            str += "rs.AddNew" + vbCrLf
+        Else
+            str += "Set cmd = Server.CreateObject(""ADODB.Command"")" + vbCrLf
+            str += "Set cmd.ActiveConnection = conn" + vbCrLf
+            str += "cmd.CommandText = ""select * from " + dt.TableName() + " where id=?""" + vbCrLf
+            str += "cmd.Parameters.Append cmd.CreateParameter(""id"", 3, 1, , id)" + vbCrLf
+            str += "rs.Open cmd, , 1, 3" + vbCrLf
+        End If
+        Dim dr As DataRow
+        For Each dr In dt.Rows
+            If Trim(Form1.password_table.Rows(dr!pass_id_passwordtable - 1)!pass_field_type) = "binary" Then
+                str += "If " & dr!field_tablename & "ColSize > 0 Then rs(""" & dr!field_tablename & """).AppendChunk " & dr!field_tablename & "Bin.Read(" & dr!field_tablename & "ColSize)" & vbCrLf
+            Else
+                str += "rs(""" & dr!field_tablename & """) = ActiveField" & dr!field_tablename & vbCrLf
+            End If
+        Next
+        str += "rs.Update" + vbCrLf
+        str += "rs.Close" + vbCrLf
+        str += "Set rs = nothing" + vbCrLf
+        Return str
     End Function
     Public Function createDelete() As String
         Return ""
@@ -371,7 +420,7 @@ Public Class clsVbnet
                                            "percent", "left", "clustered", "varchar", "constraint", "default", "tinyint", "null", "char", "top", "apply", "pivot"}
 
             While i < .TextLength
-                index = .Find(" ", i, RichTextBoxFinds.WholeWord)
+                index = .Find(" ", i, RichTextBoxFinds.None)
                 If index < 0 Then Exit While
                 If .Text.Substring(index, 1) <> " " Then
                     i += 1
@@ -387,8 +436,8 @@ Public Class clsVbnet
                     Dim keyword As String
                     For Each keyword In keywordArry
                         For i = 1 To keyword.Length
-                            Dim c1 As String = Chr(Asc(UCase(.Text.Substring(index + i - 1, 1))) + 32)
-                            Dim c2 As String = Chr(Asc(LCase(.Text.Substring(index + i - 1, 1))) - 32)
+                            Dim c1 As String = Chr(Asc(UCase(keyword.Substring(i - 1, 1))) + 32)
+                            Dim c2 As String = Chr(Asc(LCase(keyword.Substring(i - 1, 1))) - 32)
 
                             If .Text.Substring(index + i - 1, 1) = keyword.Substring(i - 1, 1) Or .Text.Substring(index + i - 1, 1) = c1 Or .Text.Substring(index + i - 1, 1) = c2 Then
                                 If .Text.Substring(index + i, 1) = " " Then
@@ -447,4 +496,15 @@ Public Class clsVbnet
 
         End With
     End Sub
+    '从 index 开始的词是否是注释
+    Public Function CheckIfComment(ByVal code As RichTextBox, ByVal index As Integer) As Boolean
+        Return index < code.TextLength AndAlso code.Text.Substring(index, 1) = "'"
+    End Function
+    '从 index 开始的词里是否有字符串的引号
+    Public Function CheckIfString(ByVal code As RichTextBox, ByVal index As Integer) As Boolean
+        Dim word As String = code.Text.Substring(Math.Min(index, code.TextLength))
+        Dim wordEnd As Integer = word.IndexOfAny(New Char() {" "c, vbCr, vbLf})
+        If wordEnd >= 0 Then word = word.Substring(0, wordEnd)
+        Return word.Contains("""")
+    End Function
 End Class

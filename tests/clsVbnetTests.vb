@@ -1,0 +1,43 @@
+Public Class clsVbnetTests
+    '表 photo_table：文本字段 title，二进制字段 photo；password 表接到程序的 Form1.password_table
+    Private Function photoGenerator() As clsVbnet
+        Dim password As New DataTable("password")
+        password.Columns.Add("pass_id", GetType(Integer))
+        password.Columns.Add("pass_field_type")
+        password.Rows.Add(1, "varchar")
+        password.Rows.Add(2, "binary")
+        Global.guanlian_web_cut.My.MyProject.Forms.Form1.password_table = password
+        Dim gen As New clsVbnet
+        gen.dt = New DataTable("photo_table")
+        gen.dt.Columns.Add("field_tablename")
+        gen.dt.Columns.Add("field_web_control_type")
+        gen.dt.Columns.Add("pass_id_passwordtable", GetType(Integer))
+        gen.dt.Rows.Add("title", "text", 1)
+        gen.dt.Rows.Add("photo", "file", 2)
+        Return gen
+    End Function
+
+    <Fact>
+    Public Sub createAddEditCode_binnay_uploads_inserts_and_updates()
+        Dim code As String = photoGenerator().createAddEditCode_binnay()
+        Assert.Contains("ActiveFieldtitle = Request.Form(""title"");", code)
+        Assert.Contains("photoBin.Write(photoMyData.BinaryData)", code)
+        Assert.Contains("if request(""method"")= ""add"" then" & vbCrLf & vbCrLf & "Set rs", code)
+        Assert.Contains("rs.AddNew" & vbCrLf & "rs(""title"") = ActiveFieldtitle" & vbCrLf & "If photoColSize > 0 Then rs(""photo"").AppendChunk photoBin.Read(photoColSize)" & vbCrLf & "rs.Update", code)
+        Assert.Contains("else" & vbCrLf & "Set rs", code)
+        Assert.Contains("where id=?", code)
+        Assert.DoesNotContain("ActiveFieldtitle &", code)
+    End Sub
+
+    <Fact>
+    Public Sub colorCode_colours_comment_and_string()
+        Dim box As New RichTextBox
+        Dim gen As clsVbnet = photoGenerator()
+        box.Text = gen.createAddEditCode_binnay() & gen.createAddEditCode_control()
+        gen.colorCode(box)
+        box.Select(box.Text.IndexOf("'copy") + 1, 1)
+        Assert.Equal(Color.Green, box.SelectionColor)
+        box.Select(box.Text.IndexOf("""select"), 1)
+        Assert.Equal(Color.Maroon, box.SelectionColor)
+    End Sub
+End Class
