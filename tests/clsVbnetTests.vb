@@ -1,19 +1,13 @@
 Public Class clsVbnetTests
     '表 photo_table：文本字段 title，二进制字段 photo；password 表接到程序的 Form1.password_table
     Private Function photoGenerator() As clsVbnet
-        Dim password As New DataTable("password")
-        password.Columns.Add("pass_id", GetType(Integer))
-        password.Columns.Add("pass_field_type")
-        password.Rows.Add(1, "varchar")
-        password.Rows.Add(2, "binary")
-        Global.guanlian_web_cut.My.MyProject.Forms.Form1.password_table = password
+        Dim ds As New DataSet
+        addField(ds, "photo_table", "title", "varchar", False)
+        addField(ds, "photo_table", "photo", "binary", True)
+        createFieldTables(ds)
+        Global.guanlian_web_cut.My.MyProject.Forms.Form1.password_table = ds.Tables("password")
         Dim gen As New clsVbnet
-        gen.dt = New DataTable("photo_table")
-        gen.dt.Columns.Add("field_tablename")
-        gen.dt.Columns.Add("field_web_control_type")
-        gen.dt.Columns.Add("pass_id_passwordtable", GetType(Integer))
-        gen.dt.Rows.Add("title", "text", 1)
-        gen.dt.Rows.Add("photo", "file", 2)
+        gen.dt = ds.Tables("photo_table")
         Return gen
     End Function
 
