@@ -498,13 +498,10 @@ Public Class clsVbnet
     End Sub
     '从 index 开始的词是否是注释
     Public Function CheckIfComment(ByVal code As RichTextBox, ByVal index As Integer) As Boolean
-        Return index < code.TextLength AndAlso code.Text.Substring(index, 1) = "'"
+        Return code.Text.Substring(index).StartsWith("'")
     End Function
     '从 index 开始的词里是否有字符串的引号
     Public Function CheckIfString(ByVal code As RichTextBox, ByVal index As Integer) As Boolean
-        Dim word As String = code.Text.Substring(Math.Min(index, code.TextLength))
-        Dim wordEnd As Integer = word.IndexOfAny(New Char() {" "c, vbCr, vbLf})
-        If wordEnd >= 0 Then word = word.Substring(0, wordEnd)
-        Return word.Contains("""")
+        Return code.Text.Substring(index).Split(" "c, vbCr, vbLf)(0).Contains("""")
     End Function
 End Class
