@@ -24,7 +24,7 @@ Public Class Crypt
         objDESCrypto.Key = byteHash
         objDESCrypto.Mode = CipherMode.ECB
 
-        byteBuff = Encoding.ASCII.GetBytes(PlainStr)
+        byteBuff = Encoding.UTF8.GetBytes(PlainStr)
 
         Return Convert.ToBase64String(objDESCrypto.CreateEncryptor().TransformFinalBlock(byteBuff, 0, byteBuff.Length))
     End Function
@@ -47,6 +47,6 @@ Public Class Crypt
 
         byteBuff = Convert.FromBase64String(PlainStr)
 
-        Return Encoding.ASCII.GetString(objDESCrypto.CreateDecryptor().TransformFinalBlock(byteBuff, 0, byteBuff.Length))
+        Return Encoding.UTF8.GetString(objDESCrypto.CreateDecryptor().TransformFinalBlock(byteBuff, 0, byteBuff.Length))
     End Function
 End Class
