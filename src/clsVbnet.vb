@@ -8,8 +8,8 @@ Public Class clsVbnet
         Dim str As String = ""
         Dim dr As DataRow
         For Each dr In dt.Rows
-            str += "Dim " + getControlType(dr!field_web_control_type)
-            str += " ActiveField" & dr!field_tablename
+            str += "Dim ActiveField" & dr!field_tablename
+            str += " As " + getControlType(dr!field_web_control_type)
             str += vbCrLf
         Next
         Return str
@@ -49,7 +49,7 @@ Public Class clsVbnet
         Dim str As String = ""
         Dim dr As DataRow
         For Each dr In dt.Rows
-            str += "ActiveField" & dr!field_tablename & " = " & getRequestStr(dr!field_web_control_type, dr!field_tablename, "") & ";"
+            str += "ActiveField" & dr!field_tablename & " = " & getRequestStr(dr!field_web_control_type, dr!field_tablename, "")
             str += vbCrLf
         Next
         Return str
@@ -138,7 +138,7 @@ Public Class clsVbnet
         '插入或更新数据
         str += "if request(""method"")= ""add"" then" & vbCrLf
         str += createBinaryInsert()
-        str += "else"
+        str += "else" & vbCrLf
         str += createBinaryUpdate()
         str += "end if" & vbCrLf
 
@@ -184,7 +184,7 @@ Public Class clsVbnet
         '插入或更新数据
         str += "if request(""method"")= ""add"" then" & vbCrLf
         str += createInsert(databaseType)
-        str += "else"
+        str += "else" & vbCrLf
         str += createUpdate(databaseType)
         str += "end if" & vbCrLf
 
@@ -227,7 +227,7 @@ Public Class clsVbnet
         '插入或更新数据
         str += "if request(""method"")= ""add"" then" & vbCrLf
         str += createBinaryInsert()
-        str += "else"
+        str += "else" & vbCrLf
         str += createBinaryUpdate()
         str += "end if" & vbCrLf
 
@@ -253,9 +253,9 @@ Public Class clsVbnet
     End Function
     Public Function createAddEditCode_control_check() As String
         Dim str As String
-        str += "if " + vbCrLf
-        str += "check_field" + vbCrLf
-        str += "Then" + vbCrLf
+        str += "if "
+        str += "check_field"
+        str += " Then" + vbCrLf
         str += "mailmailmail = Replace(body, ""<input_url>"", web_site)" + vbCrLf
         str += "'email_address , smtp server, email host domain, from address, subject, email body, email user, passwd" + vbCrLf
         str += "Call sentMail(webmaster_email, smtp_server, web_url, webmaster_email, email_info06, mailmailmail, smtp_auth_name, smtp_auth_pwd)" + vbCrLf
@@ -330,7 +330,7 @@ Public Class clsVbnet
     '      二进制字段取自上传时准备好的 <字段>Bin 和 <字段>ColSize
     '###########################################################################
     Private Function createSave(ByVal isAdd As Boolean) As String
-        Dim str As String = vbCrLf
+        Dim str As String = ""
         str += "Set rs = Server.CreateObject(""ADODB.Recordset"")" + vbCrLf
         If isAdd Then
             str += "rs.Open ""select * from " + dt.TableName() + " where 1=0"", conn, 1, 3" + vbCrLf
@@ -436,17 +436,18 @@ Public Class clsVbnet
                     Dim keyword As String
                     For Each keyword In keywordArry
                         For i = 1 To keyword.Length
+                            If index + i >= .TextLength Then Exit For
                             Dim c1 As String = Chr(Asc(UCase(keyword.Substring(i - 1, 1))) + 32)
                             Dim c2 As String = Chr(Asc(LCase(keyword.Substring(i - 1, 1))) - 32)
 
                             If .Text.Substring(index + i - 1, 1) = keyword.Substring(i - 1, 1) Or .Text.Substring(index + i - 1, 1) = c1 Or .Text.Substring(index + i - 1, 1) = c2 Then
-                                If .Text.Substring(index + i, 1) = " " Then
+                                If i < keyword.Length OrElse .Text.Substring(index + i, 1) = " " Then
 
-                                    If commtFlag = False Then
+                                    If commtFlag = False And i = keyword.Length Then
                                         'coloring keyword
-                                        .SelectionStart = index - 1
+                                        .SelectionStart = index
+                                        .SelectionLength = keyword.Length
                                         .SelectionColor = Color.Blue
-                                        .SelectionLength = keyword.Length - 1
                                     End If
 
                                 Else

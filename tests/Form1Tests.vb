@@ -25,7 +25,7 @@ Public Class Form1Tests
 
         f.cboMember.SelectedItem = "createAddEditCode"
         f.btnCreate.PerformClick()
-        Assert.Contains("ActiveFieldtitle = Request.Form(""title"");", f.rtbCode.Text)
+        Assert.Contains("ActiveFieldtitle = Request.Form(""title"")" & vbCrLf, f.rtbCode.Text)
         Assert.Contains("photoBin.Write(photoMyData.BinaryData)", f.rtbCode.Text)
         Assert.Contains("rs(""body"") = ActiveFieldbody", f.rtbCode.Text)
         Assert.Contains("If photoColSize > 0 Then rs(""photo"").AppendChunk photoBin.Read(photoColSize)", f.rtbCode.Text)

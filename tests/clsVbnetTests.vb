@@ -14,9 +14,9 @@ Public Class clsVbnetTests
     <Fact>
     Public Sub createAddEditCode_binnay_uploads_inserts_and_updates()
         Dim code As String = photoGenerator().createAddEditCode_binnay()
-        Assert.Contains("ActiveFieldtitle = Request.Form(""title"");", code)
+        Assert.Contains("ActiveFieldtitle = Request.Form(""title"")" & vbCrLf, code)
         Assert.Contains("photoBin.Write(photoMyData.BinaryData)", code)
-        Assert.Contains("if request(""method"")= ""add"" then" & vbCrLf & vbCrLf & "Set rs", code)
+        Assert.Contains("if request(""method"")= ""add"" then" & vbCrLf & "Set rs", code)
         Assert.Contains("rs.AddNew" & vbCrLf & "rs(""title"") = ActiveFieldtitle" & vbCrLf & "If photoColSize > 0 Then rs(""photo"").AppendChunk photoBin.Read(photoColSize)" & vbCrLf & "rs.Update", code)
         Assert.Contains("else" & vbCrLf & "Set rs", code)
         Assert.Contains("where id=?", code)
@@ -24,7 +24,14 @@ Public Class clsVbnetTests
     End Sub
 
     <Fact>
-    Public Sub colorCode_colours_comment_and_string()
+    Public Sub declarations_and_the_check_are_whole_statements()
+        Dim gen As clsVbnet = photoGenerator()
+        Assert.Equal("Dim ActiveFieldtitle As String" & vbCrLf & "Dim ActiveFieldphoto As Object" & vbCrLf, gen.createDefineVar(True))
+        Assert.StartsWith("if check_field Then" & vbCrLf, gen.createAddEditCode_control_check())
+    End Sub
+
+    <Fact>
+    Public Sub colorCode_colours_keyword_comment_and_string()
         Dim box As New RichTextBox
         Dim gen As clsVbnet = photoGenerator()
         box.Text = gen.createAddEditCode_binnay() & gen.createAddEditCode_control()
@@ -33,5 +40,11 @@ Public Class clsVbnetTests
         Assert.Equal(Color.Green, box.SelectionColor)
         box.Select(box.Text.IndexOf("""select"), 1)
         Assert.Equal(Color.Maroon, box.SelectionColor)
+        box.Text = "x As hello "
+        gen.colorCode(box)
+        box.Select(2, 2)
+        Assert.Equal(Color.Blue, box.SelectionColor)
+        box.Select(5, 5)
+        Assert.Equal(Color.Black, box.SelectionColor)
     End Sub
 End Class
