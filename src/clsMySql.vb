@@ -11,8 +11,8 @@ Public Class clsMysql
         Return Query(New DataSet, sql, database, "query")
     End Function
 
-    Private Function translateType(ByVal a As String) As String
-        Select Case LCase(a)
+    Private Function translateType(ByVal typeName As String) As String
+        Select Case LCase(typeName)
             Case "longblob"
                 translateType = "binary"
             Case "longtext"
@@ -20,22 +20,22 @@ Public Class clsMysql
             Case "text"
                 translateType = "ntext"
             Case Else
-                translateType = Replace(a, "()", "")
+                translateType = Replace(typeName, "()", "")
         End Select
     End Function
 
-    '表 a 的字段
-    Private Function Query2(ByVal a As String) As DataTable
+    '表 tableName 的字段
+    Private Function QueryFields(ByVal tableName As String) As DataTable
         Dim adapter As New MySqlDataAdapter("select column_name, data_type, is_nullable from information_schema.columns" & _
             " where table_schema = @database and table_name = @table order by ordinal_position", connectionString(database))
         adapter.SelectCommand.Parameters.AddWithValue("@database", database)
-        adapter.SelectCommand.Parameters.AddWithValue("@table", a)
-        Return fillTable(adapter, New DataSet, a)
+        adapter.SelectCommand.Parameters.AddWithValue("@table", tableName)
+        Return fillTable(adapter, New DataSet, tableName)
     End Function
     Public Sub getAllTablesFields(ByVal ds_tmp As DataSet)
         Dim table, dr As DataRow
         For Each table In Query("show full tables where Table_type = 'BASE TABLE'").Rows
-            For Each dr In Query2(table(0)).Rows
+            For Each dr In QueryFields(table(0)).Rows
                 addField(ds_tmp, table(0), dr!column_name, translateType(dr!data_type), dr!is_nullable = "YES")
             Next
         Next
