@@ -32,7 +32,7 @@ Public Class Crypt
     ''' <summary>
     ''' 解密函数
     ''' </summary>
-    Public Function Decrypt(ByVal PlainStr As String, ByVal key As String) As String
+    Public Function Decrypt(ByVal CipherStr As String, ByVal key As String) As String
         Dim objDESCrypto As New TripleDESCryptoServiceProvider()
         Dim objHashMD5 As New MD5CryptoServiceProvider()
 
@@ -45,7 +45,7 @@ Public Class Crypt
         objDESCrypto.Key = byteHash
         objDESCrypto.Mode = CipherMode.ECB
 
-        byteBuff = Convert.FromBase64String(PlainStr)
+        byteBuff = Convert.FromBase64String(CipherStr)
 
         Return Encoding.UTF8.GetString(objDESCrypto.CreateDecryptor().TransformFinalBlock(byteBuff, 0, byteBuff.Length))
     End Function
