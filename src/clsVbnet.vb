@@ -406,7 +406,7 @@ Public Class clsVbnet
             Dim i As Integer = 0
             Dim index As Integer = 0
             Dim commtFlag As Boolean = False  '注释需要特殊处理,同样字符串也要做特殊处理
-            Dim dotDotFlag As Boolean = False
+            Dim stringFlag As Boolean = False
 
             Dim keywordArry() As String = {"True", "False", "And", "or", "Option", "Explicit", "Implements", "Inherits", _
                                            "Overloads", "Overrides", "MustOverride", "MyBase", "Me", "MyClass", "protected", "public", _
@@ -467,10 +467,10 @@ Public Class clsVbnet
                 End If
 
                 If CheckIfString(code, index) = True Then
-                    If dotDotFlag = True Then
-                        dotDotFlag = False
+                    If stringFlag = True Then
+                        stringFlag = False
                     Else
-                        dotDotFlag = True
+                        stringFlag = True
                     End If
                 End If
 
@@ -480,7 +480,7 @@ Public Class clsVbnet
                     .SelectionColor = Color.Green
                     commtFlag = False
                     Exit While
-                ElseIf dotDotFlag = True Then
+                ElseIf stringFlag = True Then
                     'coloring string
                     Dim index2 As Integer = .Find("""", index, RichTextBoxFinds.None)
                     If index2 < 0 Then index2 = index
