@@ -27,7 +27,7 @@ Public Class Form1
         connectBar.Controls.Add(cboType)
         Dim names() As String = {"ip", "port", "username", "password", "database"}
         Dim fields() As TextBox = {txtIp, txtPort, txtUsername, txtPassword, txtDatabase}
-        For i As Integer = 0 To 4
+        For i As Integer = 0 To names.Length - 1
             connectBar.Controls.Add(New Label With {.Text = names(i), .AutoSize = True})
             connectBar.Controls.Add(fields(i))
         Next

@@ -20,7 +20,7 @@ Public Class ReaderTests
         Dim names() As String = {"id", "title", "body", "photo"}
         Dim fields As DataTable = ds.Tables("photo_table")
         Assert.Equal(4, fields.Rows.Count)
-        For i As Integer = 0 To 3
+        For i As Integer = 0 To names.Length - 1
             Dim pass As DataRow = ds.Tables("password").Rows(fields.Rows(i)!pass_id_passwordtable - 1)
             Assert.Equal({"photo_table", names(i), types(i)}, {pass!pass_table_name, pass!pass_field_name, pass!pass_field_type})
             Assert.Equal(i >= 2, pass!pass_allownull)
